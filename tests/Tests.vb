@@ -27,12 +27,13 @@ Module Tests
             Gleich(5, Boxen.Count)
         End Sub)
         Test("003 shows the map's icons and its caption", Sub()
-            Dim Farbe As Integer
+            Dim Farbe As Integer, Text As Boolean
             Starte("003_part", Function(U, N)
                 Farbe = Pixel(U, 200, 8)
-                Return N >= 5 AndAlso HatText(U)
+                Text = HatText(U)
+                Return N >= 5
             End Function)
-            Gleich(128, Farbe)
+            Gleich("128 True", Farbe & " " & Text)
         End Sub)
         Test("004 writes label and number to the console", Sub()
             Dim S = Ausgabe(Sub() Starte("004_part"))
@@ -128,7 +129,14 @@ Module Tests
             Next
             Gleich(10, Boxen.Count)
         End Sub)
-        Test("016 plays a wave while its window is open", Sub() Starte("016_part", Function(U, N) N >= 5 AndAlso HatText(U)))
+        Test("016 plays a wave while its window is open", Sub()
+            Dim Text As Boolean
+            Starte("016_part", Function(U, N)
+                Text = HatText(U)
+                Return N >= 5
+            End Function)
+            Gleich(True, Text)
+        End Sub)
         Test("017 arrow keys move the figure until the map blocks it, the view following", Sub()
             Dim Modul As Type = Assembly.Load("017_WindowsApplication1").GetType("WindowsApplication1.mMAIN")
             Dim X, Y As Integer
@@ -190,12 +198,13 @@ Module Tests
             Gleich("Es freut mich, Anna, dich echt kennen zu lernen!!! ", Boxen.Single)
         End Sub)
         Test("027 shows the picture under its caption", Sub()
-            Dim Bild As Integer
+            Dim Bild As Integer, Text As Boolean
             Starte("027_part", Function(U, N)
                 Bild = Pixel(U, 200, 150)
-                Return N >= 5 AndAlso HatText(U)
+                Text = HatText(U)
+                Return N >= 5
             End Function)
-            Gleich(64, Bild)
+            Gleich("64 True", Bild & " " & Text)
         End Sub)
         Test("028 shows sprite frame 1", Sub()
             Dim Sprite As Integer
@@ -220,11 +229,11 @@ Module Tests
             Dim A As New cFastVGAAnimation
             Dim Ergebnis As String = ""
             A.SetzeObjekt(0, 0, 0, 0, 0, 32, 32, 1)
-            For Each Lage In {New Point(32, 0), New Point(31, 31), New Point(0, 32), New Point(-31, 0)}
+            For Each Lage In {New Point(32, 0), New Point(31, 31), New Point(0, 32), New Point(-32, 0)}
                 A.SetzeObjekt(Lage.X, Lage.Y, 0, 0, 0, 32, 32, 2)
                 Ergebnis &= A.LeseObjektCollision(1, 2) & " "
             Next
-            Gleich("False True False True ", Ergebnis)
+            Gleich("False True False False ", Ergebnis)
         End Sub)
         Test("An animation loops, or stays on its last frame", Sub()
             For Each Fall In {"True|192 160 192 160 ", "False|192 160 160 160 "}
