@@ -98,6 +98,13 @@ Public Class cFastVGA
         Ziel.DrawImage(Blatt, New Rectangle(X, Y, Groesse, Groesse), Kachel(Blatt, Nr, Groesse), GraphicsUnit.Pixel)
     End Sub
 
+    ''' <summary>
+    ''' A Graphics on the z-buffer (map coordinates) with DualPlayField, else on the back buffer.
+    ''' </summary>
+    Private Function Zeichne(ByVal DualPlayField As Boolean) As Graphics
+        Return Graphics.FromImage(If(DualPlayField, m_ZBuffer, m_BackBuffer))
+    End Function
+
     Public Sub LoadIcon(ByVal Datei As String)
         m_Icon = New Bitmap(Pfad(Datei))
     End Sub
@@ -121,7 +128,7 @@ Public Class cFastVGA
     ''' the back buffer; with Schatten its shadow frame first.
     ''' </summary>
     Public Sub KopiereSprite(ByVal Nr As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal DualPlayField As Boolean, ByVal Schatten As Boolean)
-        Using Ziel As Graphics = Graphics.FromImage(If(DualPlayField, m_ZBuffer, m_BackBuffer))
+        Using Ziel As Graphics = Zeichne(DualPlayField)
             If Schatten Then Kopiere(Ziel, m_SpriteShadow, Nr, SPRITEGROESSE, X, Y)
             Kopiere(Ziel, m_Sprite, Nr, SPRITEGROESSE, X, Y)
         End Using
@@ -139,7 +146,7 @@ Public Class cFastVGA
     End Sub
 
     Public Sub KopierePic(ByVal DualPlayField As Boolean)
-        Using Ziel As Graphics = Graphics.FromImage(If(DualPlayField, m_ZBuffer, m_BackBuffer))
+        Using Ziel As Graphics = Zeichne(DualPlayField)
             Ziel.DrawImageUnscaled(m_Pic, 0, 0)
         End Using
     End Sub
@@ -188,7 +195,7 @@ Public Class cFastVGA
     ''' Starts the frame's map: into the z-buffer with DualPlayField, else into the back buffer.
     ''' </summary>
     Public Sub KopiereMap(ByVal DualPlayField As Boolean)
-        Using Ziel As Graphics = Graphics.FromImage(If(DualPlayField, m_ZBuffer, m_BackBuffer))
+        Using Ziel As Graphics = Zeichne(DualPlayField)
             Ziel.DrawImageUnscaled(m_MapBild, 0, 0)
         End Using
     End Sub

@@ -27,13 +27,7 @@ Module Tests
             Gleich(5, Boxen.Count)
         End Sub)
         Test("003 shows the map's icons and its caption", Sub()
-            Dim Farbe As Integer, Text As Boolean
-            Starte("003_part", Function(U, N)
-                Farbe = Pixel(U, 200, 8)
-                Text = HatText(U)
-                Return N >= 5
-            End Function)
-            Gleich("128 True", Farbe & " " & Text)
+            Gleich("128 True", Zeige("003_part", New Point(200, 8)))
         End Sub)
         Test("004 writes label and number to the console", Sub()
             Dim S = Ausgabe(Sub() Starte("004_part"))
@@ -129,14 +123,7 @@ Module Tests
             Next
             Gleich(10, Boxen.Count)
         End Sub)
-        Test("016 plays a wave while its window is open", Sub()
-            Dim Text As Boolean
-            Starte("016_part", Function(U, N)
-                Text = HatText(U)
-                Return N >= 5
-            End Function)
-            Gleich(True, Text)
-        End Sub)
+        Test("016 plays a wave while its window is open", Sub() Gleich("True", Zeige("016_part")))
         Test("017 arrow keys move the figure until the map blocks it, the view following", Sub()
             Dim Modul As Type = Assembly.Load("017_WindowsApplication1").GetType("WindowsApplication1.mMAIN")
             Dim X, Y As Integer
@@ -169,13 +156,7 @@ Module Tests
         End Sub)
         Test("019 writes twenty hash runs", Sub() Gleich(20, Konsole("019_part").Split({New String("#"c, 80) & " "}, StringSplitOptions.None).Length - 1))
         Test("020 shows icon 1", Sub()
-            Dim Icon, Daneben As Integer
-            Starte("020_part", Function(U, N)
-                Icon = Pixel(U, 58, 58)
-                Daneben = Pixel(U, 40, 40)
-                Return N >= 5
-            End Function)
-            Gleich("128 0", Icon & " " & Daneben)
+            Gleich("128 0 True", Zeige("020_part", New Point(58, 58), New Point(40, 40)))
         End Sub)
         Test("021 cycles the sprite's frames", Sub()
             Dim Farben As New HashSet(Of Integer)
@@ -198,21 +179,10 @@ Module Tests
             Gleich("Es freut mich, Anna, dich echt kennen zu lernen!!! ", Boxen.Single)
         End Sub)
         Test("027 shows the picture under its caption", Sub()
-            Dim Bild As Integer, Text As Boolean
-            Starte("027_part", Function(U, N)
-                Bild = Pixel(U, 200, 150)
-                Text = HatText(U)
-                Return N >= 5
-            End Function)
-            Gleich("64 True", Bild & " " & Text)
+            Gleich("64 True", Zeige("027_part", New Point(200, 150)))
         End Sub)
         Test("028 shows sprite frame 1", Sub()
-            Dim Sprite As Integer
-            Starte("028_part", Function(U, N)
-                Sprite = Pixel(U, 136, 26)
-                Return N >= 5
-            End Function)
-            Gleich(192, Sprite)
+            Gleich("192 True", Zeige("028_part", New Point(136, 26)))
         End Sub)
 
         Test("Objects step as on a numeric keypad", Sub()
@@ -335,6 +305,23 @@ Module Tests
             User.DeleteViewPort()
         End If
         Return User
+    End Function
+
+    ''' <summary>
+    ''' Runs a viewport program for five ticks and gives the red parts of its back-buffer pixels at
+    ''' Punkte and whether its caption shows, e.g. "128 0 True".
+    ''' </summary>
+    Private Function Zeige(ByVal Programm As String, ByVal ParamArray Punkte() As Point) As String
+        Dim Ergebnis As String = ""
+        Starte(Programm, Function(U, N)
+            Ergebnis = ""
+            For Each P As Point In Punkte
+                Ergebnis &= Pixel(U, P.X, P.Y) & " "
+            Next
+            Ergebnis &= HatText(U)
+            Return N >= 5
+        End Function)
+        Return Ergebnis
     End Function
 
     Private Sub Rufe(ByVal Ziel As Control, ByVal Methode As String, ByVal Argument As EventArgs)
