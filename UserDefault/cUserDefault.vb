@@ -28,6 +28,7 @@ Public Class cUserDefault
         AddHandler m_Form.FormClosed, Sub() m_Closed = True
         AddHandler m_Form.KeyDown, Sub(s, e) m_Keys(e.KeyValue And 255) = True
         AddHandler m_Form.KeyUp, Sub(s, e) m_Keys(e.KeyValue And 255) = False
+        AddHandler m_Form.Deactivate, Sub() ClearKey()
         AddHandler m_Picture.MouseMove, AddressOf OnMaus
         AddHandler m_Picture.MouseDown, AddressOf OnMaus
         AddHandler m_Picture.MouseUp, AddressOf OnMaus

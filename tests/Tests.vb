@@ -142,6 +142,16 @@ Module Tests
             Gleich(301, X)
             Gleich(64, Y)
             Gleich(157, CInt(Modul.GetField("XP").GetValue(Nothing)))
+            Dim Halt As Integer
+            Starte("017_WindowsApplication1", Function(U, N)
+                Dim PL As Integer = CInt(Modul.GetField("PL").GetValue(Nothing))
+                If N = 2 Then Rufe(U.GetPictureBox.FindForm, "OnKeyDown", New KeyEventArgs(Keys.Right))
+                If N = 4 Then Rufe(U.GetPictureBox.FindForm, "OnDeactivate", EventArgs.Empty)
+                If N = 5 Then Halt = U.MYFASTVGAANIMATION.LeseObjektX(PL)
+                X = U.MYFASTVGAANIMATION.LeseObjektX(PL)
+                Return N >= 15
+            End Function, "WindowsApplication1.mMAIN")
+            Gleich(Halt, X, "a key held when the window lost focus")
         End Sub)
         Test("024 writes the file that 018 reads back", Sub()
             Dim Alt As String = Environment.CurrentDirectory
@@ -325,7 +335,7 @@ Module Tests
     End Function
 
     Private Sub Rufe(ByVal Ziel As Control, ByVal Methode As String, ByVal Argument As EventArgs)
-        GetType(Control).GetMethod(Methode, ALLES).Invoke(Ziel, {Argument})
+        Ziel.GetType.GetMethod(Methode, ALLES).Invoke(Ziel, {Argument})
     End Sub
 
     ''' <summary>
