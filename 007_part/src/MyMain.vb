@@ -57,7 +57,7 @@ Module MyMain
             If MYUSER.MYFASTVGAANIMATION.LeseExist(1) Then
                 ' The tile under the object's position plus 16 on both axes is looked up; the
                 ' value 2 marks the stop tile.
-                If (MYUSER.MYFASTVGAANIMATION.MYFASTVGA.GetMap(MYPOS) = &H2) Then
+                If (MYUSER.MYFASTVGAANIMATION.MYFASTVGA.GetMap(MYPOS) = 2) Then
                     'Setzen der Richtung des punktes
                     MYUSER.MYFASTVGAANIMATION.SetzeRichtung(0, 1)
 
@@ -80,16 +80,16 @@ Module MyMain
 
             ' X is kept within 0 to 319 and Y within 0 to 191, so the view never starts outside
             ' these ranges.
-            If MYPOSX <= 0 + (&H0) Then
-                MYPOSX = 0 + (&H0)
+            If MYPOSX <= 0 Then
+                MYPOSX = 0
             End If
 
             If MYPOSX >= 320 - 1 Then
                 MYPOSX = 320 - 1
             End If
 
-            If MYPOSY <= 0 + (&H0) Then
-                MYPOSY = 0 + (&H0)
+            If MYPOSY <= 0 Then
+                MYPOSY = 0
             End If
 
             If MYPOSY > 200 - 9 Then

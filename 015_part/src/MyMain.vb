@@ -25,7 +25,7 @@ Module MyMain
         zufall2 = Str(zufall)
 
 
-        MsgBox("es wurde die Zahl" & zufall2 & " gewürfelt !!!", 0 + 0, "Ausgabe-Box")
+        MsgBox("es wurde die Zahl" & zufall2 & " gewürfelt !!!", MsgBoxStyle.OkOnly, "Ausgabe-Box")
 
     End Sub
 

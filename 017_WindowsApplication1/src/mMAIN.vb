@@ -116,11 +116,11 @@ Module mMAIN
             If YP <= 0 Then
                 YP = 0
             End If
-            If XP >= (320 - 0) Then
-                XP = (320 - 0)
+            If XP >= 320 Then
+                XP = 320
             End If
-            If YP >= (192 - 0) Then
-                YP = (192 - 0)
+            If YP >= 192 Then
+                YP = 192
             End If
 
             MyUser.MYFASTVGAANIMATION.MYFASTVGA.SchaueZBuffer(XP, YP)
