@@ -6,21 +6,21 @@ Imports System.Windows.Forms
 Module MyMain
     Private MYUSER As cUserDefault
     Private Sub USERMAIN()
-        Dim MYLOCALVAR, MYKONTO, MYLOCALVAR2 As Integer
+        Dim MYAUSZAHLUNG, MYKONTO, MYRESTKONTO As Integer
         'Eine Auszahlung ist Möglich dann und nur dann wenn:
 
         MYKONTO = 100
-        MYLOCALVAR2 = 100
-        MYLOCALVAR = 101
+        MYRESTKONTO = 100
+        MYAUSZAHLUNG = 101
         ' A payout is allowed when the balance is at least the requested amount; with balance 100
         ' and request 101, 100 < 101 holds, so the refusal message shows.
-        If MYKONTO < MYLOCALVAR Then
+        If MYKONTO < MYAUSZAHLUNG Then
             MsgBox("Auszahlung ist leider nicht möglich, da zuwenig Geld auf Konto")
         Else
             MsgBox("Auszahlung ist möglich")
             ' The remaining balance replaces the starting value 100 only when the payout is
             ' allowed.
-            MYLOCALVAR2 = MYKONTO - MYLOCALVAR
+            MYRESTKONTO = MYKONTO - MYAUSZAHLUNG
         End If
 
     End Sub
