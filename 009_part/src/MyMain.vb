@@ -112,7 +112,7 @@ Module MyMain
         System.Console.WriteLine(" MK-DOS > Prozess the Programm ...")
 
         '*******************************************
-        ' Hier Proggrammablauf einf khren
+        ' Hier Programmablauf einführen
         '*******************************************
         USERMAIN()
         '********************************************
